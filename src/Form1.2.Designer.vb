@@ -1,0 +1,62 @@
+Partial Class Form1
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents Label5 As System.Windows.Forms.Label
+    Friend WithEvents txtDate As System.Windows.Forms.TextBox
+    Friend WithEvents Button1 As System.Windows.Forms.Button
+    Friend WithEvents txtDir1 As System.Windows.Forms.TextBox
+    Friend WithEvents Button3 As System.Windows.Forms.Button
+    Friend WithEvents txtDir2 As System.Windows.Forms.TextBox
+    Friend WithEvents Button4 As System.Windows.Forms.Button
+    Friend WithEvents txtDir3 As System.Windows.Forms.TextBox
+    Friend WithEvents Button5 As System.Windows.Forms.Button
+    Friend WithEvents txtDir4 As System.Windows.Forms.TextBox
+    Friend WithEvents Button6 As System.Windows.Forms.Button
+    Friend WithEvents txtDir5 As System.Windows.Forms.TextBox
+    Friend WithEvents Button7 As System.Windows.Forms.Button
+    Friend WithEvents txtDir6 As System.Windows.Forms.TextBox
+    Friend WithEvents Button8 As System.Windows.Forms.Button
+    Friend WithEvents txtDir12 As System.Windows.Forms.TextBox
+    Friend WithEvents Button9 As System.Windows.Forms.Button
+    Friend WithEvents txtDir11 As System.Windows.Forms.TextBox
+    Friend WithEvents Button10 As System.Windows.Forms.Button
+    Friend WithEvents txtDir10 As System.Windows.Forms.TextBox
+    Friend WithEvents Button11 As System.Windows.Forms.Button
+    Friend WithEvents txtDir9 As System.Windows.Forms.TextBox
+    Friend WithEvents Button12 As System.Windows.Forms.Button
+    Friend WithEvents txtDir8 As System.Windows.Forms.TextBox
+    Friend WithEvents Button13 As System.Windows.Forms.Button
+    Friend WithEvents txtDir7 As System.Windows.Forms.TextBox
+    Friend WithEvents rtxLog As System.Windows.Forms.RichTextBox
+    Friend WithEvents btnSave As System.Windows.Forms.Button
+    Friend WithEvents btnBU As System.Windows.Forms.Button
+    Friend WithEvents FBD As System.Windows.Forms.FolderBrowserDialog
+    Friend WithEvents chkAuto As System.Windows.Forms.CheckBox
+    Friend WithEvents PictureBox1 As System.Windows.Forms.PictureBox
+    Friend WithEvents btnStop As System.Windows.Forms.Button
+    Friend WithEvents lblFTP As System.Windows.Forms.Label
+    Friend WithEvents Button14 As System.Windows.Forms.Button
+
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents c10 As System.Windows.Forms.CheckBox
+    Friend WithEvents c11 As System.Windows.Forms.CheckBox
+    Friend WithEvents c21 As System.Windows.Forms.CheckBox
+    Friend WithEvents c20 As System.Windows.Forms.CheckBox
+    Friend WithEvents c31 As System.Windows.Forms.CheckBox
+    Friend WithEvents c30 As System.Windows.Forms.CheckBox
+    Friend WithEvents c41 As System.Windows.Forms.CheckBox
+    Friend WithEvents c40 As System.Windows.Forms.CheckBox
+    Friend WithEvents c51 As System.Windows.Forms.CheckBox
+    Friend WithEvents c50 As System.Windows.Forms.CheckBox
+    Friend WithEvents c61 As System.Windows.Forms.CheckBox
+    Friend WithEvents c60 As System.Windows.Forms.CheckBox
+    Friend WithEvents c71 As System.Windows.Forms.CheckBox
+    Friend WithEvents c70 As System.Windows.Forms.CheckBox
+    Friend WithEvents c81 As System.Windows.Forms.CheckBox
+    Friend WithEvents c80 As System.Windows.Forms.CheckBox
+    Friend WithEvents c91 As System.Windows.Forms.CheckBox
+    Friend WithEvents c90 As System.Windows.Forms.CheckBox
+    Friend WithEvents c101 As System.Windows.Forms.CheckBox
+    Friend WithEvents c100 As System.Windows.Forms.CheckBox
+End Class

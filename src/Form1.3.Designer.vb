@@ -1,0 +1,52 @@
+Partial Class Form1
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents c111 As System.Windows.Forms.CheckBox
+    Friend WithEvents c110 As System.Windows.Forms.CheckBox
+    Friend WithEvents c121 As System.Windows.Forms.CheckBox
+    Friend WithEvents c120 As System.Windows.Forms.CheckBox
+    Friend WithEvents Button15 As System.Windows.Forms.Button
+    Friend WithEvents txtDir1200 As System.Windows.Forms.TextBox
+    Friend WithEvents Button16 As System.Windows.Forms.Button
+    Friend WithEvents txtDir1100 As System.Windows.Forms.TextBox
+    Friend WithEvents Button17 As System.Windows.Forms.Button
+    Friend WithEvents txtDir1000 As System.Windows.Forms.TextBox
+    Friend WithEvents Button18 As System.Windows.Forms.Button
+    Friend WithEvents txtDir900 As System.Windows.Forms.TextBox
+    Friend WithEvents Button19 As System.Windows.Forms.Button
+    Friend WithEvents txtDir800 As System.Windows.Forms.TextBox
+    Friend WithEvents Button20 As System.Windows.Forms.Button
+    Friend WithEvents txtDir700 As System.Windows.Forms.TextBox
+    Friend WithEvents Button21 As System.Windows.Forms.Button
+    Friend WithEvents txtDir600 As System.Windows.Forms.TextBox
+    Friend WithEvents Button22 As System.Windows.Forms.Button
+    Friend WithEvents txtDir500 As System.Windows.Forms.TextBox
+    Friend WithEvents Button23 As System.Windows.Forms.Button
+    Friend WithEvents txtDir400 As System.Windows.Forms.TextBox
+    Friend WithEvents Button24 As System.Windows.Forms.Button
+    Friend WithEvents txtDir300 As System.Windows.Forms.TextBox
+    Friend WithEvents Button25 As System.Windows.Forms.Button
+    Friend WithEvents txtDir200 As System.Windows.Forms.TextBox
+    Friend WithEvents Button26 As System.Windows.Forms.Button
+    Friend WithEvents txtDir100 As System.Windows.Forms.TextBox
+    Friend WithEvents lblTime As System.Windows.Forms.Label
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents lblStat As System.Windows.Forms.Label
+    Friend WithEvents c122 As System.Windows.Forms.CheckBox
+    Friend WithEvents c112 As System.Windows.Forms.CheckBox
+    Friend WithEvents c102 As System.Windows.Forms.CheckBox
+    Friend WithEvents c92 As System.Windows.Forms.CheckBox
+    Friend WithEvents c82 As System.Windows.Forms.CheckBox
+    Friend WithEvents c72 As System.Windows.Forms.CheckBox
+    Friend WithEvents c62 As System.Windows.Forms.CheckBox
+    Friend WithEvents c52 As System.Windows.Forms.CheckBox
+    Friend WithEvents c42 As System.Windows.Forms.CheckBox
+    Friend WithEvents c32 As System.Windows.Forms.CheckBox
+    Friend WithEvents c22 As System.Windows.Forms.CheckBox
+    Friend WithEvents c12 As System.Windows.Forms.CheckBox
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents grpP As System.Windows.Forms.GroupBox
+    Friend WithEvents chkFileMask As System.Windows.Forms.CheckBox
+    Friend WithEvents lblSSH As System.Windows.Forms.Label
+    Friend WithEvents chkNoCheck As System.Windows.Forms.CheckBox
+End Class
