@@ -93,7 +93,7 @@ Partial Public Class Form1
         ' reaches the caller.
         objStreamWriter = New StreamWriter(AppExePath + "Setting.txt")
         objStreamWriter.WriteLine(txtDate.Text)
-        objStreamWriter.WriteLine("ftp01.fileserver.example")
+        objStreamWriter.WriteLine("ftp01.backupserver.example")
         objStreamWriter.WriteLine(WELROTIAPort)
         objStreamWriter.WriteLine(WELROTIAUser)
         ' The password goes back out in the encrypted form it was read in, so ReadSetting must run

@@ -17,7 +17,7 @@ Partial Public Class Form1
     ' GetProcessesByName includes this process, so a count above one means another copy is already
     ' running. End stops at once, before any setting is read or any file is written.
     If existingProcesses.Length > 1 Then End
-    Dim s As New clsEncryptDecrypt(clsEncryptDecrypt.AlgorithmType.Tripple_DES)
+    Dim s As New clsEncryptDecrypt(clsEncryptDecrypt.AlgorithmType.AESAlgorithm)
 
     ' READ EMAIL SETTING
     Dim reader As New StreamReader(AppExePath & "Setting1.txt")
@@ -31,7 +31,7 @@ Partial Public Class Form1
 
     ' Both password lines, here and at 83, are decrypted with the same key, so Setting1.txt and
     ' Setting.txt must be encrypted with it.
-    strEmailPWD = s.Decrypt(tempt, "YOUR_ENCRYPTION_KEY")
+    strEmailPWD = s.Decrypt(tempt, "ENCRYPTION_KEY_PLACEHOLDER")
     strReply = reader.ReadLine()
     tempt = reader.ReadLine()
     ' Only the exact, case-sensitive text "True" turns mail on. Any other text, or a missing line,
@@ -108,7 +108,7 @@ Partial Public Class Form1
       ' shows.
       txtDate.Text = varX
       chkAuto.Checked = bolAutoRun
-      WELROTIAPassword = s.Decrypt(COUSAPWD, "YOUR_ENCRYPTION_KEY")
+      WELROTIAPassword = s.Decrypt(COUSAPWD, "ENCRYPTION_KEY_PLACEHOLDER")
       ' The last line selects the protocol for the whole run. Empty or missing means FTP, any
       ' other text means SFTP.
       COUSASSH = reader2.ReadLine()

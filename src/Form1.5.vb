@@ -641,10 +641,9 @@ Partial Public Class Form1
                         dtLastWrite = fi.LastWriteTime.ToShortDateString
                         IntRet = fi.Length
                         gLogSDir = fi.DirectoryName
-                        ' Drops the first two characters, meaning the drive letter and colon. For
-                        ' example, "C:\Data\Sub" becomes "\Data\Sub". A source path that does not
-                        ' start with a drive letter loses two other characters instead.
-                        gLogSDir = gLogSDir.Substring(2) 'remove drive (C:)
+                        ' Drops the drive letter and colon where the path has one. For example,
+                        ' "C:\Data\Sub" becomes "\Data\Sub", and "/home/u" stays as it is.
+                        gLogSDir = gLogSDir.Substring(Path.GetPathRoot(gLogSDir).TrimEnd("\"c, "/"c).Length) 'remove drive (C:)
                         gLogFileName = Path.GetFileName(File)
                         gLogFolder = File
                         ' Every 101 files, the log box is replaced rather than prepended to. This

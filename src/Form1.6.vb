@@ -79,7 +79,7 @@ Partial Public Class Form1
                         dtFDate = FileInfos.LastWriteTime.ToShortDateString
                         strFTPFolder = FileInfos.DirectoryName
                         dblFFileSize = FileInfos.Length
-                        strFTPFolder = strFTPFolder.Substring(2)
+                        strFTPFolder = strFTPFolder.Substring(Path.GetPathRoot(strFTPFolder).TrimEnd("\"c, "/"c).Length)
                         strFileName = Path.GetFileName(strFullFile)
                         strFTPFile = strFullFile
 
@@ -257,7 +257,7 @@ Partial Public Class Form1
         lblFTP.Text = "Scanning Folders and Files......" & StrFolder
         Application.DoEvents()
 
-        Dim Log As StreamWriter = New StreamWriter("C:\MINOLIX\LOG\" & strLogFileName & ".txt", True)
+        Dim Log As StreamWriter = New StreamWriter(AppExePath & "LOG\" & strLogFileName & ".txt", True)
         Log.WriteLine("")
         Log.WriteLine(CStr(Date.Now) & vbTab & "File Mask Date: " & txtDate.Text)
         Log.Close()
@@ -419,7 +419,7 @@ Partial Public Class Form1
                     dtFDate = FileInfos.LastWriteTimeUtc
                     strFTPFolder = FileInfos.DirectoryName
                     dblFFileSize = FileInfos.Length
-                    strFTPFolder = strFTPFolder.Substring(2)
+                    strFTPFolder = strFTPFolder.Substring(Path.GetPathRoot(strFTPFolder).TrimEnd("\"c, "/"c).Length)
                     strFileName = Path.GetFileName(strFullFile)
                     strFTPFile = strFullFile
 

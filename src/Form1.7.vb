@@ -19,9 +19,8 @@ Partial Public Class Form1
         Application.DoEvents()
         Dim sw As StreamWriter
 
-        ' This header always goes to the fixed C:\MINOLIX\LOG folder. The error and done lines go
-        ' under AppExePath & "LOG\".
-        sw = New StreamWriter("C:\MINOLIX\LOG\" & strLogFileName & ".txt", True)
+        ' The header, the error and the done lines all go under AppExePath & "LOG\".
+        sw = New StreamWriter(AppExePath & "LOG\" & strLogFileName & ".txt", True)
 
         sw.WriteLine("")
         sw.WriteLine(DateTime.Now & vbTab & "File Mask Date: " & txtDate.Text)
@@ -87,10 +86,10 @@ Partial Public Class Form1
                 strRemoteDir = StrFolder
                 strRemoteDir = Replace(strRemoteDir, "\", "/")
 
-                ' Dropping the first two characters removes the drive letter and colon, so a local
-                ' folder C:\Data\Work becomes the remote path /Data/Work. The remote tree mirrors
-                ' the local path without the drive.
-                strRemoteDir = strRemoteDir.Substring(2)
+                ' Dropping the drive letter and colon, where the path has one, makes a local
+                ' folder C:\Data\Work the remote path /Data/Work. The remote tree mirrors the
+                ' local path without the drive.
+                strRemoteDir = strRemoteDir.Substring(Path.GetPathRoot(strRemoteDir).TrimEnd("\"c, "/"c).Length)
                 Dim StrArray() As String
                 StrArray = Split(strRemoteDir, "/")
                 Dim strTempDir As String

@@ -7,7 +7,7 @@ Public Class Form2
         ReadSetting()
         Try
 
-            txtFTP.Text = "ftp01.fileserver.example"
+            txtFTP.Text = "ftp01.backupserver.example"
             txtPort.Text = WELROTIAPort
             txtUser.Text = WELROTIAUser
 
@@ -40,7 +40,7 @@ Public Class Form2
         Dim writer As New StreamWriter(AppExePath + "Setting.txt")
         writer.WriteLine(COUSABUDate)
         ' The fixed host is saved here, not txtFTP.Text.
-        writer.WriteLine("ftp01.fileserver.example")
+        writer.WriteLine("ftp01.backupserver.example")
         writer.WriteLine(txtPort.Text)
         writer.WriteLine(txtUser.Text)
 
