@@ -36,11 +36,15 @@ class Mailbox:
 
 
 def authenticate(server, session, envelope, mechanism, auth_data):
-    return AuthResult(success=auth_data.login.decode() == mail_user and auth_data.password.decode() == password)
+    return AuthResult(success=auth_data.login.decode() == mail_user and auth_data.password.decode() == password,
+                      handled=False)
 
 
 tls = ssl.create_default_context(ssl.Purpose.CLIENT_AUTH)
 tls.load_cert_chain(root + "/smtp.crt", root + "/smtp.key")
+# Mono's TLS client offers only older versions and signature algorithms.
+tls.minimum_version = ssl.TLSVersion.TLSv1
+tls.set_ciphers("DEFAULT:@SECLEVEL=0")
 smtp = Controller(Mailbox(), hostname="127.0.0.1", port=smtp_port, tls_context=tls, require_starttls=True,
                   authenticator=authenticate, auth_required=True, server_hostname="localhost")
 smtp.start()

@@ -30,7 +30,9 @@ if [ ! -f "$ROOT/smtp.crt" ]; then
   cert-sync --quiet /etc/ssl/certs/ca-certificates.crt >/dev/null 2>&1 || true
 fi
 
-if [ -f "$ROOT/servers.pid" ]; then kill "$(cat "$ROOT/servers.pid")" 2>/dev/null || true; sleep 1; fi
+if [ -f "$ROOT/servers.pid" ] && kill "$(cat "$ROOT/servers.pid")" 2>/dev/null; then
+  while kill -0 "$(cat "$ROOT/servers.pid")" 2>/dev/null; do sleep 0.2; done
+fi
 /usr/bin/python3 "$HERE/servers.py" "$ROOT" "$USER_NAME" "$PASSWORD" "${FTP_PORT:-2121}" "${SFTP_PORT:-2222}" \
   "${SMTP_PORT:-2525}" >"$ROOT/servers.log" 2>&1 &
 echo $! >"$ROOT/servers.pid"

@@ -67,7 +67,7 @@ Public Class Bench
     End Function
 
     Public Shared Function Start(program As String, arguments As String) As Process
-        Dim info As New ProcessStartInfo(program, arguments) With {.UseShellExecute = False, .RedirectStandardOutput = True}
+        Dim info As New ProcessStartInfo(program, arguments) With {.UseShellExecute = False, .RedirectStandardOutput = True, .RedirectStandardError = True}
         info.EnvironmentVariables("MONO_IOMAP") = "all"
         Return Process.Start(info)
     End Function
@@ -76,8 +76,9 @@ Public Class Bench
     Public Shared Function Run(folder As String, ParamArray actions As String()) As String
         Using driver = Start("mono", """" & folder & "MINOLIX.Tests.exe"" " & String.Join(" ", actions))
             Dim output = driver.StandardOutput.ReadToEndAsync()
+            Dim errors = driver.StandardError.ReadToEndAsync()
             If Not driver.WaitForExit(180000) Then driver.Kill()
-            Return output.Result
+            Return output.Result & errors.Result
         End Using
     End Function
 
