@@ -63,7 +63,7 @@ class SshServer(asyncssh.SSHServer):
 
 
 async def serve_sftp():
-    await asyncssh.listen("127.0.0.1", sftp_port, server_host_keys=[root + "/ssh_host_key"],
+    await asyncssh.listen("127.0.0.1", sftp_port, server_host_keys=[root + "/ssh_host_key"], reuse_address=True,
                           server_factory=SshServer,
                           sftp_factory=lambda channel: asyncssh.SFTPServer(channel, chroot=root + "/sftp"))
     print("servers ready", flush=True)
