@@ -2,6 +2,7 @@
 # on 127.0.0.1 only, each with its own root folder under ROOT. Started by servers.sh.
 # Usage: servers.py ROOT USER PASSWORD FTP_PORT SFTP_PORT SMTP_PORT
 import asyncio
+import os
 import ssl
 import sys
 import threading
@@ -70,4 +71,7 @@ async def serve_sftp():
     await asyncio.Event().wait()
 
 
-asyncio.run(serve_sftp())
+try:
+    asyncio.run(serve_sftp())
+finally:
+    os._exit(1)  # also when a server can't start: no half-started process keeps the ports
