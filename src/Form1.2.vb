@@ -112,23 +112,22 @@ Partial Public Class Form1
 
     Private Sub ReadSetting()
         Try
-            Dim objStreamReader As StreamReader
-            objStreamReader = New StreamReader(AppExePath + "Setting.txt")
-            ' The first line goes to COUSABUDate, not back into txtDate.
-            COUSABUDate = objStreamReader.ReadLine
-            WELROTIAServer = objStreamReader.ReadLine
-            WELROTIAPort = objStreamReader.ReadLine
-            WELROTIAUser = objStreamReader.ReadLine
-            COUSAPWD = objStreamReader.ReadLine
-            Dim oEncyptDecrypt As New EncryptDecryptLibrary.clsEncryptDecrypt(AlgorithmType.AES256)
-            ' If decryption throws, the empty Catch ends the read here, so COUSASSH keeps its
-            ' previous value.
-            WELROTIAPassword = oEncyptDecrypt.Decrypt(COUSAPWD, "ENCRYPTION_KEY_PLACEHOLDER")
-            ' The sixth line is the auto flag written from chkAuto. It is read only to advance to
-            ' the next line and is discarded, so chkAuto is not restored here.
-            objStreamReader.ReadLine()
-            COUSASSH = objStreamReader.ReadLine
-            objStreamReader.Close()
+            Using objStreamReader As New StreamReader(AppExePath + "Setting.txt")
+                ' The first line goes to COUSABUDate, not back into txtDate.
+                COUSABUDate = objStreamReader.ReadLine
+                WELROTIAServer = objStreamReader.ReadLine
+                WELROTIAPort = objStreamReader.ReadLine
+                WELROTIAUser = objStreamReader.ReadLine
+                COUSAPWD = objStreamReader.ReadLine
+                Dim oEncyptDecrypt As New EncryptDecryptLibrary.clsEncryptDecrypt(AlgorithmType.AES256)
+                ' If decryption throws, the empty Catch ends the read here, so COUSASSH keeps its
+                ' previous value.
+                WELROTIAPassword = oEncyptDecrypt.Decrypt(COUSAPWD, "ENCRYPTION_KEY_PLACEHOLDER")
+                ' The sixth line is the auto flag written from chkAuto. It is read only to advance to
+                ' the next line and is discarded, so chkAuto is not restored here.
+                objStreamReader.ReadLine()
+                COUSASSH = objStreamReader.ReadLine
+            End Using
         Catch
         End Try
     End Sub
@@ -196,37 +195,36 @@ Partial Public Class Form1
     ''' </summary>
     Private Sub ReadOption()
         Try
-            Dim objStreamReader As StreamReader
-            objStreamReader = New StreamReader(AppExePath + "Option.txt")
-            ' Each line is converted implicitly from text to Boolean. A blank or missing line
-            ' fails to convert, and the empty Catch then stops the read, so boxes read before it
-            ' keep the new values and the rest keep their old ones. For example, a file with 10
-            ' lines sets c10 through c51 only.
-            c10.Checked = objStreamReader.ReadLine
-            c11.Checked = objStreamReader.ReadLine
-            c20.Checked = objStreamReader.ReadLine
-            c21.Checked = objStreamReader.ReadLine
-            c30.Checked = objStreamReader.ReadLine
-            c31.Checked = objStreamReader.ReadLine
-            c40.Checked = objStreamReader.ReadLine
-            c41.Checked = objStreamReader.ReadLine
-            c50.Checked = objStreamReader.ReadLine
-            c51.Checked = objStreamReader.ReadLine
-            c60.Checked = objStreamReader.ReadLine
-            c61.Checked = objStreamReader.ReadLine
-            c70.Checked = objStreamReader.ReadLine
-            c71.Checked = objStreamReader.ReadLine
-            c80.Checked = objStreamReader.ReadLine
-            c81.Checked = objStreamReader.ReadLine
-            c90.Checked = objStreamReader.ReadLine
-            c91.Checked = objStreamReader.ReadLine
-            c100.Checked = objStreamReader.ReadLine
-            c101.Checked = objStreamReader.ReadLine
-            c110.Checked = objStreamReader.ReadLine
-            c111.Checked = objStreamReader.ReadLine
-            c120.Checked = objStreamReader.ReadLine
-            c121.Checked = objStreamReader.ReadLine
-            objStreamReader.Close()
+            Using objStreamReader As New StreamReader(AppExePath + "Option.txt")
+                ' Each line is converted implicitly from text to Boolean. A blank or missing line
+                ' fails to convert, and the empty Catch then stops the read, so boxes read before it
+                ' keep the new values and the rest keep their old ones. For example, a file with 10
+                ' lines sets c10 through c51 only.
+                c10.Checked = objStreamReader.ReadLine
+                c11.Checked = objStreamReader.ReadLine
+                c20.Checked = objStreamReader.ReadLine
+                c21.Checked = objStreamReader.ReadLine
+                c30.Checked = objStreamReader.ReadLine
+                c31.Checked = objStreamReader.ReadLine
+                c40.Checked = objStreamReader.ReadLine
+                c41.Checked = objStreamReader.ReadLine
+                c50.Checked = objStreamReader.ReadLine
+                c51.Checked = objStreamReader.ReadLine
+                c60.Checked = objStreamReader.ReadLine
+                c61.Checked = objStreamReader.ReadLine
+                c70.Checked = objStreamReader.ReadLine
+                c71.Checked = objStreamReader.ReadLine
+                c80.Checked = objStreamReader.ReadLine
+                c81.Checked = objStreamReader.ReadLine
+                c90.Checked = objStreamReader.ReadLine
+                c91.Checked = objStreamReader.ReadLine
+                c100.Checked = objStreamReader.ReadLine
+                c101.Checked = objStreamReader.ReadLine
+                c110.Checked = objStreamReader.ReadLine
+                c111.Checked = objStreamReader.ReadLine
+                c120.Checked = objStreamReader.ReadLine
+                c121.Checked = objStreamReader.ReadLine
+            End Using
         Catch
         End Try
     End Sub

@@ -14,8 +14,8 @@ Partial Public Class Form1
         grpP.Height = 428
         grpP.Width = 999
         dtStartTime = Date.Now()
-        ' The button stays disabled for the whole run. It is enabled again only on the non-aborted
-        ' path, just before the program ends.
+        ' The button stays disabled for the whole run. It is enabled again by Stop, or on the
+        ' non-aborted path just before the program ends.
         btnBU.Enabled = False
         ' Cleared before the run, so an abort from an earlier run neither cuts this one short nor
         ' marks it as aborted in the email.
@@ -73,6 +73,7 @@ Partial Public Class Form1
                         If System.IO.File.Exists(AppExePath & "txtDir1.txt") Then
                             Dim stReader As StreamReader = New StreamReader(AppExePath & "txtDir1.txt")
                             Dim txtString As String = stReader.ReadToEnd()
+                            stReader.Close()
                             Dim arrString() As String
                             ' Split on vbNewLine breaks only on CR LF pairs. A list file saved
                             ' with bare LF line endings comes through as one entry and is passed
@@ -164,6 +165,7 @@ Partial Public Class Form1
                         If System.IO.File.Exists(AppExePath & "txtDir2.txt") Then
                             Dim stReader As StreamReader = New StreamReader(AppExePath & "txtDir2.txt")
                             Dim txtString As String = stReader.ReadToEnd()
+                            stReader.Close()
                             Dim arrString() As String
                             arrString = Split(txtString, vbNewLine)
                             If arrString.Length > 0 Then
@@ -239,6 +241,7 @@ Partial Public Class Form1
                         If System.IO.File.Exists(AppExePath & "txtDir3.txt") Then
                             Dim stReader As StreamReader = New StreamReader(AppExePath & "txtDir3.txt")
                             Dim txtString As String = stReader.ReadToEnd()
+                            stReader.Close()
                             Dim arrString() As String
                             arrString = Split(txtString, vbNewLine)
                             If arrString.Length > 0 Then
@@ -313,6 +316,7 @@ Partial Public Class Form1
                         If System.IO.File.Exists(AppExePath & "txtDir4.txt") Then
                             Dim stReader As StreamReader = New StreamReader(AppExePath & "txtDir4.txt")
                             Dim txtString As String = stReader.ReadToEnd()
+                            stReader.Close()
                             Dim arrString() As String
                             arrString = Split(txtString, vbNewLine)
                             If arrString.Length > 0 Then
@@ -385,6 +389,7 @@ Partial Public Class Form1
                         If System.IO.File.Exists(AppExePath & "txtDir5.txt") Then
                             Dim stReader As StreamReader = New StreamReader(AppExePath & "txtDir5.txt")
                             Dim txtString As String = stReader.ReadToEnd()
+                            stReader.Close()
                             Dim arrString() As String
                             arrString = Split(txtString, vbNewLine)
                             If arrString.Length > 0 Then
@@ -458,6 +463,7 @@ Partial Public Class Form1
                         If System.IO.File.Exists(AppExePath & "txtDir6.txt") Then
                             Dim stReader As StreamReader = New StreamReader(AppExePath & "txtDir6.txt")
                             Dim txtString As String = stReader.ReadToEnd()
+                            stReader.Close()
                             Dim arrString() As String
                             arrString = Split(txtString, vbNewLine)
                             If arrString.Length > 0 Then
@@ -527,6 +533,7 @@ Partial Public Class Form1
                         If System.IO.File.Exists(AppExePath & "txtDir7.txt") Then
                             Dim stReader As StreamReader = New StreamReader(AppExePath & "txtDir7.txt")
                             Dim txtString As String = stReader.ReadToEnd()
+                            stReader.Close()
                             Dim arrString() As String
                             arrString = Split(txtString, vbNewLine)
                             If arrString.Length > 0 Then
@@ -600,6 +607,7 @@ Partial Public Class Form1
                         If System.IO.File.Exists(AppExePath & "txtDir8.txt") Then
                             Dim stReader As StreamReader = New StreamReader(AppExePath & "txtDir8.txt")
                             Dim txtString As String = stReader.ReadToEnd()
+                            stReader.Close()
                             Dim arrString() As String
                             arrString = Split(txtString, vbNewLine)
                             If arrString.Length > 0 Then
@@ -675,6 +683,7 @@ Partial Public Class Form1
                         If System.IO.File.Exists(AppExePath & "txtDir9.txt") Then
                             Dim stReader As StreamReader = New StreamReader(AppExePath & "txtDir9.txt")
                             Dim txtString As String = stReader.ReadToEnd()
+                            stReader.Close()
                             Dim arrString() As String
                             arrString = Split(txtString, vbNewLine)
                             If arrString.Length > 0 Then
@@ -748,6 +757,7 @@ Partial Public Class Form1
                         If System.IO.File.Exists(AppExePath & "txtDir10.txt") Then
                             Dim stReader As StreamReader = New StreamReader(AppExePath & "txtDir10.txt")
                             Dim txtString As String = stReader.ReadToEnd()
+                            stReader.Close()
                             Dim arrString() As String
                             arrString = Split(txtString, vbNewLine)
                             If arrString.Length > 0 Then
@@ -819,6 +829,7 @@ Partial Public Class Form1
                         If System.IO.File.Exists(AppExePath & "txtDir11.txt") Then
                             Dim stReader As StreamReader = New StreamReader(AppExePath & "txtDir11.txt")
                             Dim txtString As String = stReader.ReadToEnd()
+                            stReader.Close()
                             Dim arrString() As String
                             arrString = Split(txtString, vbNewLine)
                             If arrString.Length > 0 Then
@@ -891,6 +902,7 @@ Partial Public Class Form1
                         If System.IO.File.Exists(AppExePath & "txtDir12.txt") Then
                             Dim stReader As StreamReader = New StreamReader(AppExePath & "txtDir12.txt")
                             Dim txtString As String = stReader.ReadToEnd()
+                            stReader.Close()
                             Dim arrString() As String
                             arrString = Split(txtString, vbNewLine)
                             If arrString.Length > 0 Then
@@ -988,7 +1000,7 @@ Partial Public Class Form1
         ' This blocks the UI thread for 2000 ms, which is 2 seconds. The form does not repaint or
         ' take clicks during the pause.
         System.Threading.Thread.Sleep(2000)
-        ' On abort the handler returns here. btnBU stays disabled, Setting.txt is not rewritten
+        ' On abort the handler returns here. Setting.txt is not rewritten
         ' and the program keeps running. Only a run that was not aborted reaches the end of the
         ' program below.
         If bolStop = True Then

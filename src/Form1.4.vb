@@ -69,10 +69,9 @@ Partial Public Class Form1
     Dim reader2 As New StreamReader(AppExePath & "Setting.txt")
     Try
       strDATE = reader2.ReadLine()
-      ' This compares text, not dates. A line starting with 2 to 9 is always greater, "1/1/1900"
-      ' itself is not, and a missing line counts as empty and is not. Only a greater line turns
-      ' the mask on for the run.
-      If strDATE > "1/1/1900" Then
+      ' Only a date later than 1/1/1900 turns the mask on for the run. A missing line, or text
+      ' that is no date, leaves it off.
+      If IsDate(strDATE) AndAlso CDate(strDATE) > #1/1/1900# Then
         ' On Friday and Saturday the mask stays off, so those runs use the unmasked backup calls.
         ' Other days with a stored date use the masked ones.
         If Date.Now.DayOfWeek = DayOfWeek.Friday Or Date.Now.DayOfWeek = DayOfWeek.Saturday Then

@@ -9,17 +9,8 @@ Partial Public Class Form1
         grpP.Visible = False
         bolStop = True
         btnBU.Enabled = True
-        ' The sleep blocks the UI thread for five seconds. The copy loop runs on the same thread
-        ' through DoEvents, so it makes no progress during the wait and does not see bolStop until
-        ' this handler returns.
-        System.Threading.Thread.Sleep(5000)
-        ' Ends every running process named MINOLIX, including this instance and any other copy of
-        ' the program. Nothing after this handler runs in this process.
-        Dim p() As Process = Process.GetProcessesByName("MINOLIX")
-        Dim pp As Process
-        For Each pp In p
-            pp.Kill()
-        Next
+        ' The copy loop runs on the same thread through DoEvents and sees bolStop as soon as this
+        ' handler returns: it logs the abort, and the program keeps running.
     End Sub
 
     ''' <summary>
@@ -584,12 +575,14 @@ Partial Public Class Form1
             lblFTP.Text = "Sent Mail Failed...and Ready"
             System.Windows.Forms.Application.DoEvents()
         End Try
+        message.Dispose()
+        smtp.Dispose()
     End Sub
     ''' <summary>
     ''' Copies each file under StrFolder into strDFolder, keeping the folder path minus its drive. A
-    ''' file is copied when it is missing at the destination or differs by day or size. Files are
-    ''' appended to the LOG text files under AppExePath, which must already exist, since nothing
-    ''' here creates it.
+    ''' file is copied when it is missing at the destination, or when the copy there is older or
+    ''' differs in size. Files are appended to the LOG text files under AppExePath, which must
+    ''' already exist, since nothing here creates it.
     ''' </summary>
     Public Function BackUptoFolder(ByVal StrFolder As String, ByVal strDFolder As String) As Boolean
         Dim bBreak As Boolean
@@ -598,11 +591,11 @@ Partial Public Class Form1
         Dim gTotFile As String() 'Auxiliar var, store and count Files
         Try
             ' The full file list is built before any copying. Any exception here, including one
-            ' from a single unreadable subfolder, is reported as "No such Directory", and nothing
-            ' is copied from this source.
+            ' from a single unreadable subfolder, is shown with its own message, and nothing is
+            ' copied from this source.
             gTotFile = Directory.GetFiles(StrFolder, "*.*", SearchOption.AllDirectories)
-        Catch
-            MsgBox("No such Directory")
+        Catch ex As Exception
+            MsgBox(ex.Message)
             Return False
         End Try
 
@@ -635,10 +628,7 @@ Partial Public Class Form1
                 If strDFolder <> "" Then
                     Try
                         fi = New FileInfo(File)
-                        ' Assigning the short date string to a Date discards the time of day. For
-                        ' example, a file last written in the afternoon compares as midnight of
-                        ' that day.
-                        dtLastWrite = fi.LastWriteTime.ToShortDateString
+                        dtLastWrite = fi.LastWriteTime
                         IntRet = fi.Length
                         gLogSDir = fi.DirectoryName
                         ' Drops the drive letter and colon where the path has one. For example,
@@ -671,19 +661,15 @@ Partial Public Class Form1
                             If System.IO.File.Exists(StrPathB) Then
                                 Dim fm As FileInfo
                                 fm = New FileInfo(StrPathB)
-                                ' Like dtLastWrite, this Date holds only the day, because it is
-                                ' parsed back from ToShortDateString. The comparison below is
-                                ' therefore by calendar day, not by time of day.
-                                Dim dtCLastWrite As Date = fm.LastWriteTime.ToShortDateString
+                                Dim dtCLastWrite As Date = fm.LastWriteTime
                                 Dim IntRetB As Double = fm.Length
                                 ' Shows the destination value first and the source value second,
                                 ' for both the date and the length.
                                 lblStat.Text = dtCLastWrite.ToShortDateString + " : " & dtLastWrite.ToShortDateString
                                 lblStat.Text = lblStat.Text + " - " & IntRetB.ToString + " : " & IntRet.ToString
                                 System.Windows.Forms.Application.DoEvents()
-                                ' A file is copied when its source day is later or its length
-                                ' differs. A file saved again later on the same day with the same
-                                ' length is skipped, because the day-only dates compare equal.
+                                ' A file is copied when its source is newer or its length
+                                ' differs.
                                 If ((dtCLastWrite < dtLastWrite) Or (IntRetB <> IntRet)) Then
                                     rtxLog.Text = "Copying-RW: " + gLogFolder + vbCrLf + rtxLog.Text
                                     System.Windows.Forms.Application.DoEvents()

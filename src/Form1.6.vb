@@ -220,7 +220,7 @@ Partial Public Class Form1
 
                 lblFTP.Text = "FTP Session Closed"
                 Application.DoEvents()
-                session.Close()
+                If session.Opened Then session.Close()
             End Using
 
             If bolStop Then
@@ -420,6 +420,7 @@ Partial Public Class Form1
                     strFTPFolder = FileInfos.DirectoryName
                     dblFFileSize = FileInfos.Length
                     strFTPFolder = strFTPFolder.Substring(Path.GetPathRoot(strFTPFolder).TrimEnd("\"c, "/"c).Length)
+                    strFTPFolder = Replace(strFTPFolder, "\", "/")
                     strFileName = Path.GetFileName(strFullFile)
                     strFTPFile = strFullFile
 
@@ -468,7 +469,7 @@ Partial Public Class Form1
                                 dtLDate = dtFDate
 
                                 Application.DoEvents()
-                                If dtFTPFileDate.ToShortDateString < dtLDate.ToShortDateString Or dblFTPFileSize <> dblFFileSize Then
+                                If dtFTPFileDate.Date < dtLDate.Date Or dblFTPFileSize <> dblFFileSize Then
 
                                     Dim transferResult As TransferOperationResult
                                     transferResult = session.PutFiles(strFullFile, "/" & strFTPFolder & "/", False, transferOptions)
@@ -496,7 +497,6 @@ Partial Public Class Form1
                                 Application.DoEvents()
 
                                 'Check if folders exist, create if not
-                                strFTPFolder = Replace(strFTPFolder, "\", "/")
                                 Dim strFTPFolderArr() As String
                                 strFTPFolderArr = Split(strFTPFolder, "/")
                                 Dim strPath1 As String
@@ -598,7 +598,7 @@ Partial Public Class Form1
             Logd.WriteLine(CStr(Date.Now) & vbTab & lblTime.Text)
             Logd.Close()
 
-            session.Close()
+            If session.Opened Then session.Close()
             lblFTP.Text = "SFTP Session Closed"
             Application.DoEvents()
             session.Dispose()

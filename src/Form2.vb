@@ -89,23 +89,23 @@ Public Class Form2
     End Sub
     Private Sub ReadSetting()
         Try
-            Dim sr As New StreamReader(AppExePath + "Setting.txt")
+            Using sr As New StreamReader(AppExePath + "Setting.txt")
 
-            COUSABUDate = sr.ReadLine
+                COUSABUDate = sr.ReadLine
 
-            WELROTIAServer = sr.ReadLine
-            WELROTIAPort = sr.ReadLine
-            WELROTIAUser = sr.ReadLine
+                WELROTIAServer = sr.ReadLine
+                WELROTIAPort = sr.ReadLine
+                WELROTIAUser = sr.ReadLine
 
-            COUSAPWD = sr.ReadLine
-            Dim TMP As String
+                COUSAPWD = sr.ReadLine
+                Dim TMP As String
 
-            ' The auto flag line is read only to move on to the SSH line.
-            TMP = sr.ReadLine
+                ' The auto flag line is read only to move on to the SSH line.
+                TMP = sr.ReadLine
 
-            COUSASSH = sr.ReadLine
+                COUSASSH = sr.ReadLine
 
-            sr.Close()
+            End Using
         Catch
             ' If the file cannot be read, the port falls back to 0 and any fields not yet read
             ' keep their earlier values.
@@ -113,28 +113,28 @@ Public Class Form2
         End Try
 
         Try
-            Dim sr1 As New StreamReader(AppExePath + "Setting1.txt")
-            txtSMTPServer.Text = sr1.ReadLine
-            txtSMTPPort.Text = sr1.ReadLine
-            txtSMTPUser.Text = sr1.ReadLine
+            Using sr1 As New StreamReader(AppExePath + "Setting1.txt")
+                txtSMTPServer.Text = sr1.ReadLine
+                txtSMTPPort.Text = sr1.ReadLine
+                txtSMTPUser.Text = sr1.ReadLine
 
-            Dim tmpPwd As String
-            tmpPwd = sr1.ReadLine
+                Dim tmpPwd As String
+                tmpPwd = sr1.ReadLine
 
-            Dim enc As New EncryptDecryptLibrary.clsEncryptDecrypt(
-                EncryptDecryptLibrary.clsEncryptDecrypt.AlgorithmType.AESAlgorithm)
+                Dim enc As New EncryptDecryptLibrary.clsEncryptDecrypt(
+                    EncryptDecryptLibrary.clsEncryptDecrypt.AlgorithmType.AESAlgorithm)
 
 
-            txtSMTPPWD.Text = enc.Decrypt(tmpPwd, "ENCRYPTION_KEY_PLACEHOLDER")
-            txtSMTPReply.Text = sr1.ReadLine
-            Dim TMP1 As String = sr1.ReadLine
+                txtSMTPPWD.Text = enc.Decrypt(tmpPwd, "ENCRYPTION_KEY_PLACEHOLDER")
+                txtSMTPReply.Text = sr1.ReadLine
+                Dim TMP1 As String = sr1.ReadLine
 
-            ' Only the exact text "True" checks the box, so a missing line reads as unchecked.
-            If TMP1 = "True" Then chkActive.Checked = True Else chkActive.Checked = False
+                ' Only the exact text "True" checks the box, so a missing line reads as unchecked.
+                If TMP1 = "True" Then chkActive.Checked = True Else chkActive.Checked = False
 
-            txtCO.Text = sr1.ReadLine
+                txtCO.Text = sr1.ReadLine
 
-            sr1.Close()
+            End Using
         Catch
             txtSMTPPort.Text = 0
         End Try

@@ -1,6 +1,6 @@
 Public Class FolderTests
     ' Two rows set to Folder, backed up from the BackUp button; a second run copies only the changed
-    ' file, and a row whose folder is missing is refused.
+    ' file, and a row whose folder is missing is refused with the reason.
     <Fact>
     Public Sub BackUp_CopiesNewAndChangedFilesUnderTheDestination()
         Dim program = Bench.NewProgramFolder()
@@ -18,12 +18,15 @@ Public Class FolderTests
         Assert.Contains("Done......" & second, Bench.Logs(program))
         Assert.Empty(Bench.Logs(program, errors:=True))
 
+        ' b.txt is saved again later the same day, at the same length.
         Bench.Reset(program)
-        File.AppendAllText(first & "/sub/b.txt", " changed")
+        File.WriteAllText(first & "/sub/b.txt", "SUB/B.TXT")
+        File.SetLastWriteTime(target & first & "/sub/b.txt", Date.Today.AddHours(1))
+        File.SetLastWriteTime(first & "/sub/b.txt", Date.Today.AddHours(2))
         Bench.WriteRows(program, False, first, target, second, target & "/two", "/no/such/folder", target)
         output = Bench.Run(program, "btnBU")
-        Assert.Contains("Message: No such Directory", output)
-        Assert.Equal("sub/b.txt changed", File.ReadAllText(target & first & "/sub/b.txt"))
+        Assert.Contains("Message: Could not find a part of the path '/no/such/folder'", output)
+        Assert.Equal("SUB/B.TXT", File.ReadAllText(target & first & "/sub/b.txt"))
         Assert.Contains("Skipping: " & first & "/a.txt", output)
         Assert.DoesNotContain(first & "/a.txt", Bench.Logs(program))
         Assert.Contains(first & "/sub/b.txt", Bench.Logs(program))

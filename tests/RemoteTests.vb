@@ -51,8 +51,8 @@ Public Class RemoteTests
         Assert.False(File.Exists(remote & "/sub/old.txt"))
     End Sub
 
-    ' SFTP file by file: the remote folders are made and the files go up; a wrong fingerprint
-    ' fails the open and nothing goes up.
+    ' SFTP file by file: the remote folders are made and the files go up, then only a changed
+    ' file; a wrong fingerprint fails the open and nothing goes up.
     <Fact>
     Public Sub Sftp_MakesTheFoldersAndSendsTheFiles()
         Dim program = Bench.NewProgramFolder()
@@ -65,11 +65,22 @@ Public Class RemoteTests
         Assert.Equal("sub/deep/b.txt", File.ReadAllText(remote & "/sub/deep/b.txt"))
         Assert.Contains(source & "/sub/deep/b.txt", Bench.Logs(program))
 
+        ' Again: a.txt, changed in a later month than its copy there, goes up; b.txt is skipped.
+        Bench.Reset(program)
+        Bench.WriteSetting(program, "1/1/1900", 2222, "backup", False, Fingerprint)
+        Bench.WriteRows(program, False, source, "FTP")
+        File.WriteAllText(source & "/a.txt", "A.TXT")
+        File.SetLastWriteTime(source & "/a.txt", #1/5/2026 12:00#)
+        File.SetLastWriteTime(remote & "/a.txt", #12/1/2025 12:00#)
+        Dim output = Bench.Run(program, "btnBU")
+        Assert.Equal("A.TXT", File.ReadAllText(remote & "/a.txt"))
+        Assert.Contains("Skipped: " & source & "/sub/deep/b.txt", output)
+
         Dim other = Bench.NewTree("c.txt")
         Bench.Reset(program)
         Bench.WriteSetting(program, "1/1/1900", 2222, "backup", False, "ssh-ed25519 255 AAAAwrong")
         Bench.WriteRows(program, False, other, "FTP")
-        Dim output = Bench.Run(program, "btnBU")
+        output = Bench.Run(program, "btnBU")
         Assert.Contains("Host key could not be verified", output)
         Assert.False(Directory.Exists(Bench.Servers & "sftp" & other))
     End Sub

@@ -64,6 +64,7 @@ Namespace WinSCP
 
         Private mFtp As FtpClient
         Private mSftp As SftpClient
+        Private mOpened As Boolean
 
         Public Sub Open(ByVal options As SessionOptions)
             Dim connectTimeout As TimeSpan = If(options.Timeout > TimeSpan.Zero, options.Timeout, TimeSpan.FromSeconds(15))
@@ -87,17 +88,27 @@ Namespace WinSCP
                     Sub(sender, e) e.CanTrust = (expected <> "" AndAlso expected = e.FingerPrintSHA256.TrimEnd("="c))
                 mSftp.Connect()
             End If
+            mOpened = True
         End Sub
 
+        ' True from a successful Open until Close.
+        Public ReadOnly Property Opened As Boolean
+            Get
+                Return mOpened
+            End Get
+        End Property
+
         Public Sub Close()
+            If Not mOpened Then Throw New InvalidOperationException("Session is not opened")
+            Dispose()
+        End Sub
+
+        Public Sub Dispose() Implements IDisposable.Dispose
             If mFtp IsNot Nothing Then mFtp.Dispose()
             If mSftp IsNot Nothing Then mSftp.Dispose()
             mFtp = Nothing
             mSftp = Nothing
-        End Sub
-
-        Public Sub Dispose() Implements IDisposable.Dispose
-            Close()
+            mOpened = False
         End Sub
 
         ' A remote path may mix \ and / and double a slash: all are one separator.
