@@ -631,9 +631,7 @@ Partial Public Class Form1
                         dtLastWrite = fi.LastWriteTime
                         IntRet = fi.Length
                         gLogSDir = fi.DirectoryName
-                        ' Drops the drive letter and colon where the path has one. For example,
-                        ' "C:\Data\Sub" becomes "\Data\Sub", and "/home/u" stays as it is.
-                        gLogSDir = gLogSDir.Substring(Path.GetPathRoot(gLogSDir).TrimEnd("\"c, "/"c).Length) 'remove drive (C:)
+                        gLogSDir = RemoveDrive(gLogSDir) 'remove drive (C:)
                         gLogFileName = Path.GetFileName(File)
                         gLogFolder = File
                         ' Every 101 files, the log box is replaced rather than prepended to. This

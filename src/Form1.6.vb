@@ -79,7 +79,7 @@ Partial Public Class Form1
                         dtFDate = FileInfos.LastWriteTime.ToShortDateString
                         strFTPFolder = FileInfos.DirectoryName
                         dblFFileSize = FileInfos.Length
-                        strFTPFolder = strFTPFolder.Substring(Path.GetPathRoot(strFTPFolder).TrimEnd("\"c, "/"c).Length)
+                        strFTPFolder = RemoveDrive(strFTPFolder)
                         strFileName = Path.GetFileName(strFullFile)
                         strFTPFile = strFullFile
 
@@ -419,7 +419,7 @@ Partial Public Class Form1
                     dtFDate = FileInfos.LastWriteTimeUtc
                     strFTPFolder = FileInfos.DirectoryName
                     dblFFileSize = FileInfos.Length
-                    strFTPFolder = strFTPFolder.Substring(Path.GetPathRoot(strFTPFolder).TrimEnd("\"c, "/"c).Length)
+                    strFTPFolder = RemoveDrive(strFTPFolder)
                     strFTPFolder = Replace(strFTPFolder, "\", "/")
                     strFileName = Path.GetFileName(strFullFile)
                     strFTPFile = strFullFile

@@ -89,7 +89,7 @@ Partial Public Class Form1
                 ' Dropping the drive letter and colon, where the path has one, makes a local
                 ' folder C:\Data\Work the remote path /Data/Work. The remote tree mirrors the
                 ' local path without the drive.
-                strRemoteDir = strRemoteDir.Substring(Path.GetPathRoot(strRemoteDir).TrimEnd("\"c, "/"c).Length)
+                strRemoteDir = RemoveDrive(strRemoteDir)
                 Dim StrArray() As String
                 StrArray = Split(strRemoteDir, "/")
                 Dim strTempDir As String
