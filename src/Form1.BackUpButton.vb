@@ -85,12 +85,12 @@ Partial Public Class Form1
                                     bCopied = False
                                     ' Only entries that are exactly empty are skipped. A line
                                     ' holding only spaces is passed on as a folder path.
-                                    If CStr(arrString(t).ToString()) <> "" Then
+                                    If arrString(t) <> "" Then
                                         ' With the list option on, each line of the list file
                                         ' replaces the slot's own folder, so the path in txtDir1
                                         ' is never backed up itself. That path only shows up in
                                         ' the error message when the list file is missing.
-                                        strDir = CStr(arrString(t).ToString())
+                                        strDir = arrString(t)
                                         ' c11 picks a copy to a local folder and overrides every
                                         ' remote choice. Otherwise a non-empty COUSASSH picks SSH
                                         ' and chkFileMask picks the file-mask routine, which gives
@@ -171,11 +171,11 @@ Partial Public Class Form1
                             If arrString.Length > 0 Then
                                 For t = 0 To arrString.Length - 1
                                     bCopied = False
-                                    If CStr(arrString(t).ToString()) <> "" Then
+                                    If arrString(t) <> "" Then
                                         ' Each list entry replaces the slot's folder, as in slot
                                         ' 1. A file with bare LF line endings arrives as a single
                                         ' entry.
-                                        strDir = CStr(arrString(t).ToString())
+                                        strDir = arrString(t)
                                         If c21.Checked = True Then
                                             bCopied = BackUptoFolder(strDir, strName1)
                                         Else
@@ -247,11 +247,11 @@ Partial Public Class Form1
                             If arrString.Length > 0 Then
                                 For t = 0 To arrString.Length - 1
                                     bCopied = False
-                                    If CStr(arrString(t).ToString()) <> "" Then
+                                    If arrString(t) <> "" Then
                                         ' Each list entry replaces the slot's folder, as in slot
                                         ' 1. A file with bare LF line endings arrives as a single
                                         ' entry.
-                                        strDir = CStr(arrString(t).ToString())
+                                        strDir = arrString(t)
                                         If c31.Checked = True Then
                                             bCopied = BackUptoFolder(strDir, strName1)
                                         Else
@@ -322,11 +322,11 @@ Partial Public Class Form1
                             If arrString.Length > 0 Then
                                 For t = 0 To arrString.Length - 1
                                     bCopied = False
-                                    If CStr(arrString(t).ToString()) <> "" Then
+                                    If arrString(t) <> "" Then
                                         ' Each list entry replaces the slot's folder, as in slot
                                         ' 1. A file with bare LF line endings arrives as a single
                                         ' entry.
-                                        strDir = CStr(arrString(t).ToString())
+                                        strDir = arrString(t)
                                         If c41.Checked = True Then
                                             bCopied = BackUptoFolder(strDir, strName1)
                                         Else
@@ -395,11 +395,11 @@ Partial Public Class Form1
                             If arrString.Length > 0 Then
                                 For t = 0 To arrString.Length - 1
                                     bCopied = False
-                                    If CStr(arrString(t).ToString()) <> "" Then
+                                    If arrString(t) <> "" Then
                                         ' Each list entry replaces the slot's folder, as in slot
                                         ' 1. A file with bare LF line endings arrives as a single
                                         ' entry.
-                                        strDir = CStr(arrString(t).ToString())
+                                        strDir = arrString(t)
                                         If c51.Checked = True Then
                                             bCopied = BackUptoFolder(strDir, strName1)
                                         Else
@@ -469,11 +469,11 @@ Partial Public Class Form1
                             If arrString.Length > 0 Then
                                 For t = 0 To arrString.Length - 1
                                     bCopied = False
-                                    If CStr(arrString(t).ToString()) <> "" Then
+                                    If arrString(t) <> "" Then
                                         ' Each list entry replaces the slot's folder, as in slot
                                         ' 1. A file with bare LF line endings arrives as a single
                                         ' entry.
-                                        strDir = CStr(arrString(t).ToString())
+                                        strDir = arrString(t)
                                         If c61.Checked = True Then
                                             bCopied = BackUptoFolder(strDir, strName1)
                                         Else
@@ -539,11 +539,11 @@ Partial Public Class Form1
                             If arrString.Length > 0 Then
                                 For t = 0 To arrString.Length - 1
                                     bCopied = False
-                                    If CStr(arrString(t).ToString()) <> "" Then
+                                    If arrString(t) <> "" Then
                                         ' Each list entry replaces the slot's folder, as in slot
                                         ' 1. A file with bare LF line endings arrives as a single
                                         ' entry.
-                                        strDir = CStr(arrString(t).ToString())
+                                        strDir = arrString(t)
                                         If c71.Checked = True Then
                                             bCopied = BackUptoFolder(strDir, strName1)
                                         Else
@@ -613,11 +613,11 @@ Partial Public Class Form1
                             If arrString.Length > 0 Then
                                 For t = 0 To arrString.Length - 1
                                     bCopied = False
-                                    If CStr(arrString(t).ToString()) <> "" Then
+                                    If arrString(t) <> "" Then
                                         ' Each list entry replaces the slot's folder, as in slot
                                         ' 1. A file with bare LF line endings arrives as a single
                                         ' entry.
-                                        strDir = CStr(arrString(t).ToString())
+                                        strDir = arrString(t)
                                         If c81.Checked = True Then
                                             bCopied = BackUptoFolder(strDir, strName1)
                                         Else
@@ -689,11 +689,11 @@ Partial Public Class Form1
                             If arrString.Length > 0 Then
                                 For t = 0 To arrString.Length - 1
                                     bCopied = False
-                                    If CStr(arrString(t).ToString()) <> "" Then
+                                    If arrString(t) <> "" Then
                                         ' Each list entry replaces the slot's folder, as in slot
                                         ' 1. A file with bare LF line endings arrives as a single
                                         ' entry.
-                                        strDir = CStr(arrString(t).ToString())
+                                        strDir = arrString(t)
                                         If c91.Checked = True Then
                                             bCopied = BackUptoFolder(strDir, strName1)
                                         Else
@@ -763,11 +763,11 @@ Partial Public Class Form1
                             If arrString.Length > 0 Then
                                 For t = 0 To arrString.Length - 1
                                     bCopied = False
-                                    If CStr(arrString(t).ToString()) <> "" Then
+                                    If arrString(t) <> "" Then
                                         ' Each list entry replaces the slot's folder, as in slot
                                         ' 1. A file with bare LF line endings arrives as a single
                                         ' entry.
-                                        strDir = CStr(arrString(t).ToString())
+                                        strDir = arrString(t)
                                         If c101.Checked = True Then
                                             bCopied = BackUptoFolder(strDir, strName1)
                                         Else
@@ -835,11 +835,11 @@ Partial Public Class Form1
                             If arrString.Length > 0 Then
                                 For t = 0 To arrString.Length - 1
                                     bCopied = False
-                                    If CStr(arrString(t).ToString()) <> "" Then
+                                    If arrString(t) <> "" Then
                                         ' Each list entry replaces the slot's folder, as in slot
                                         ' 1. A file with bare LF line endings arrives as a single
                                         ' entry.
-                                        strDir = CStr(arrString(t).ToString())
+                                        strDir = arrString(t)
                                         If c111.Checked = True Then
                                             bCopied = BackUptoFolder(strDir, strName1)
                                         Else
@@ -908,11 +908,11 @@ Partial Public Class Form1
                             If arrString.Length > 0 Then
                                 For t = 0 To arrString.Length - 1
                                     bCopied = False
-                                    If CStr(arrString(t).ToString()) <> "" Then
+                                    If arrString(t) <> "" Then
                                         ' Each list entry replaces the slot's folder, as in slot
                                         ' 1. A file with bare LF line endings arrives as a single
                                         ' entry.
-                                        strDir = CStr(arrString(t).ToString())
+                                        strDir = arrString(t)
                                         If c121.Checked = True Then
                                             bCopied = BackUptoFolder(strDir, strName1)
                                         Else

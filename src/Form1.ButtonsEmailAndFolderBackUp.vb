@@ -654,7 +654,7 @@ Partial Public Class Form1
 
                             ' Size is shown in thousands of bytes. For example, 2,048,000 bytes
                             ' displays as "2,048.00 kb".
-                            lblFTP.Text = "File Size: " & (IntRet / (1000)).ToString("N2") & " kb" & "  - " & intFullCount & " Files Processed"
+                            lblFTP.Text = "File Size: " & (IntRet / 1000).ToString("N2") & " kb" & "  - " & intFullCount & " Files Processed"
                             System.Windows.Forms.Application.DoEvents()
                             If System.IO.File.Exists(StrPathB) Then
                                 Dim fm As FileInfo

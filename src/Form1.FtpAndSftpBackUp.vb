@@ -35,7 +35,7 @@ Partial Public Class Form1
             rtxLog.Text = "Starting......" & StrFolder
             Dim Log As StreamWriter = New StreamWriter(AppExePath & "LOG\" & strLogFileName & ".txt", True)
             Log.WriteLine("")
-            Log.WriteLine(CStr(Date.Now) & vbTab & "Starting......" & StrFolder)
+            Log.WriteLine(Date.Now & vbTab & "Starting......" & StrFolder)
             Log.Close()
             Application.DoEvents()
 
@@ -119,7 +119,7 @@ Partial Public Class Form1
 
                                 If session.FileExists(strFTPFileToUp) Then
                                     ' UPLOAD MODIFIED DATE FILE
-                                    lblFTP.Text = "File Size: " & ((dblFFileSize) / 1000).ToString("N2") & " kb " & " - " & intFullCount & " Files Processed"
+                                    lblFTP.Text = "File Size: " & (dblFFileSize / 1000).ToString("N2") & " kb " & " - " & intFullCount & " Files Processed"
                                     Application.DoEvents()
 
                                     dtFTPFileDate = session.GetFileInfo(strFTPFileToUp).LastWriteTime.ToShortDateString
@@ -136,7 +136,7 @@ Partial Public Class Form1
                                         Try
 
                                             Dim Log1 As StreamWriter = New StreamWriter(AppExePath & "LOG\" & strLogFileName & ".txt", True)
-                                            Log1.WriteLine(CStr(Date.Now) & vbTab & strFullFile)
+                                            Log1.WriteLine(Date.Now & vbTab & strFullFile)
                                             Log1.Close()
                                         Catch ex As Exception
                                             rtxLog.Text = "Failed: " & strFullFile & vbCrLf & rtxLog.Text
@@ -148,7 +148,7 @@ Partial Public Class Form1
                                         Application.DoEvents()
                                     End If
                                 Else
-                                    lblFTP.Text = "File Size: " & ((dblFFileSize) / 1000).ToString("N2") & " kb " & " > " & intFullCount & " Processed"
+                                    lblFTP.Text = "File Size: " & (dblFFileSize / 1000).ToString("N2") & " kb " & " > " & intFullCount & " Processed"
                                     lblStat.Text = "New: " & strFileName
                                     Application.DoEvents()
                                     rtxLog.Text = "Uploading-W: " & strFullFile & vbCrLf & rtxLog.Text
@@ -159,7 +159,7 @@ Partial Public Class Form1
                                     Try
 
                                         Dim Log1 As StreamWriter = New StreamWriter(AppExePath & "LOG\" & strLogFileName & ".txt", True)
-                                        Log1.WriteLine(CStr(Date.Now) & vbTab & strFullFile)
+                                        Log1.WriteLine(Date.Now & vbTab & strFullFile)
                                         Log1.Close()
 
                                     Catch ex As Exception
@@ -182,7 +182,7 @@ Partial Public Class Form1
                                 Application.DoEvents()
 
                                 Dim ErrLog As StreamWriter = New StreamWriter(AppExePath & "LOG\err" & strLogFileName & ".txt", True)
-                                ErrLog.WriteLine("Error " & vbTab & CStr(Date.Now) & vbTab & ex.Message)
+                                ErrLog.WriteLine("Error " & vbTab & Date.Now & vbTab & ex.Message)
                                 ErrLog.Close()
                                 session.Close()
                                 Thread.Sleep(5000)
@@ -198,7 +198,7 @@ Partial Public Class Form1
 
                         Else
                             Dim ErrLog As StreamWriter = New StreamWriter(AppExePath & "LOG\err" & strLogFileName & ".txt", True)
-                            ErrLog.WriteLine("Files Open: " & vbTab & CStr(Date.Now) & vbTab & "" & strFullFile)
+                            ErrLog.WriteLine("Files Open: " & vbTab & Date.Now & vbTab & strFullFile)
                             ErrLog.Close()
 
                         End If
@@ -207,8 +207,8 @@ Partial Public Class Form1
 
                         rtxLog.Text = "Failed: " & strFullFile
                         Dim ErrLog As StreamWriter = New StreamWriter(AppExePath & "LOG\err" & strLogFileName & ".txt", True)
-                        ErrLog.WriteLine("Failed: " & vbTab & CStr(Date.Now) & vbTab & "" & strFullFile)
-                        ErrLog.WriteLine("Error " & vbTab & CStr(Date.Now) & vbTab & ex.Message)
+                        ErrLog.WriteLine("Failed: " & vbTab & Date.Now & vbTab & strFullFile)
+                        ErrLog.WriteLine("Error " & vbTab & Date.Now & vbTab & ex.Message)
                         ErrLog.Close()
 
                         lblFTP.Text = ex.Message
@@ -226,7 +226,7 @@ Partial Public Class Form1
             If bolStop Then
                 Dim Loga As StreamWriter = New StreamWriter(AppExePath & "LOG\" & strLogFileName & ".txt", True)
                 rtxLog.Text = "User Abort......" & StrFolder
-                Loga.WriteLine(CStr(Date.Now) & vbTab & "User Abort......" & StrFolder)
+                Loga.WriteLine(Date.Now & vbTab & "User Abort......" & StrFolder)
                 lblFTP.Text = "User Abort"
                 Application.DoEvents()
                 Loga.Close()
@@ -234,8 +234,8 @@ Partial Public Class Form1
             Else
                 Dim Logd As StreamWriter = New StreamWriter(AppExePath & "LOG\" & strLogFileName & ".txt", True)
                 rtxLog.Text = "Done......" & StrFolder
-                Logd.WriteLine(CStr(Date.Now) & vbTab & "Done......" & StrFolder)
-                Logd.WriteLine(CStr(Date.Now) & vbTab & lblTime.Text)
+                Logd.WriteLine(Date.Now & vbTab & "Done......" & StrFolder)
+                Logd.WriteLine(Date.Now & vbTab & lblTime.Text)
                 Logd.Close()
                 lblFTP.Text = ""
                 Application.DoEvents()
@@ -259,7 +259,7 @@ Partial Public Class Form1
 
         Dim Log As StreamWriter = New StreamWriter(AppExePath & "LOG\" & strLogFileName & ".txt", True)
         Log.WriteLine("")
-        Log.WriteLine(CStr(Date.Now) & vbTab & "File Mask Date: " & txtDate.Text)
+        Log.WriteLine(Date.Now & vbTab & "File Mask Date: " & txtDate.Text)
         Log.Close()
         Application.DoEvents()
 
@@ -324,7 +324,7 @@ Partial Public Class Form1
 
             Catch ex As Exception
                 Dim ErrLog As StreamWriter = New StreamWriter(AppExePath & "LOG\err" & strLogFileName & ".txt", True)
-                ErrLog.WriteLine("Error " & vbTab & CStr(Date.Now) & vbTab & ex.Message)
+                ErrLog.WriteLine("Error " & vbTab & Date.Now & vbTab & ex.Message)
                 ErrLog.Close()
                 FTPFMBackUP = False
             End Try
@@ -338,8 +338,8 @@ Partial Public Class Form1
 
         Dim Logd As StreamWriter = New StreamWriter(AppExePath & "LOG\" & strLogFileName & ".txt", True)
         rtxLog.Text = "Done......" & StrFolder
-        Logd.WriteLine(CStr(Date.Now) & vbTab & "Done......" & StrFolder)
-        Logd.WriteLine(CStr(Date.Now) & vbTab & lblTime.Text)
+        Logd.WriteLine(Date.Now & vbTab & "Done......" & StrFolder)
+        Logd.WriteLine(Date.Now & vbTab & lblTime.Text)
         Logd.Close()
 
     End Function
@@ -374,7 +374,7 @@ Partial Public Class Form1
 
         Dim Log As StreamWriter = New StreamWriter(AppExePath & "LOG\" & strLogFileName & ".txt", True)
         Log.WriteLine("")
-        Log.WriteLine(CStr(Date.Now) & vbTab & "SFTP......" & Folder)
+        Log.WriteLine(Date.Now & vbTab & "SFTP......" & Folder)
         Log.Close()
         rtxLog.Text = "Starting......" & Folder
         Application.DoEvents()
@@ -455,7 +455,7 @@ Partial Public Class Form1
 
                             If session.FileExists(strFTPFileToUp) Then
                                 'FILE COUNTER
-                                lblFTP.Text = "File Size: " & ((dblFFileSize) / 1000).ToString("N2") & " kb " & " - " & intFullCount & " Files Processed"
+                                lblFTP.Text = "File Size: " & (dblFFileSize / 1000).ToString("N2") & " kb " & " - " & intFullCount & " Files Processed"
                                 Application.DoEvents()
                                 Dim dtFTPFileDate As DateTime
                                 Dim dblFTPFileSize As Double
@@ -476,7 +476,7 @@ Partial Public Class Form1
                                     transferResult.Check()
                                     Try
                                         Dim Log1 As StreamWriter = New StreamWriter(AppExePath & "LOG\" & strLogFileName & ".txt", True)
-                                        Log1.WriteLine(CStr(Date.Now) & vbTab & strFullFile)
+                                        Log1.WriteLine(Date.Now & vbTab & strFullFile)
                                         rtxLog.Text = "Uploaded-RW: " & strFullFile & vbCrLf & rtxLog.Text
                                         Log1.Close()
 
@@ -493,7 +493,7 @@ Partial Public Class Form1
                                 End If
 
                             Else
-                                lblFTP.Text = "File Size: " & ((dblFFileSize) / 1000).ToString("N2") & " kb " & " - " & intFullCount & " Files Processed"
+                                lblFTP.Text = "File Size: " & (dblFFileSize / 1000).ToString("N2") & " kb " & " - " & intFullCount & " Files Processed"
                                 Application.DoEvents()
 
                                 'Check if folders exist, create if not
@@ -542,7 +542,7 @@ Partial Public Class Form1
                                 SSHBackUp = True
                                 Try
                                     Dim Log1 As StreamWriter = New StreamWriter(AppExePath & "LOG\" & strLogFileName & ".txt", True)
-                                    Log1.WriteLine(CStr(Date.Now) & vbTab & strFullFile)
+                                    Log1.WriteLine(Date.Now & vbTab & strFullFile)
                                     Log1.Close()
                                     rtxLog.Text = "Uploaded-W: " & strFullFile & vbCrLf & rtxLog.Text
                                     Application.DoEvents()
@@ -566,7 +566,7 @@ Partial Public Class Form1
 
                     Else
                         Dim ErrLog As StreamWriter = New StreamWriter(AppExePath & "LOG\err" & strLogFileName & ".txt", True)
-                        ErrLog.WriteLine("Files Open: " & vbTab & CStr(Date.Now) & vbTab & "" & strFullFile)
+                        ErrLog.WriteLine("Files Open: " & vbTab & Date.Now & vbTab & strFullFile)
                         ErrLog.Close()
 
                     End If
@@ -580,8 +580,8 @@ Partial Public Class Form1
                     rtxLog.Text = "Failed: " & strFullFile
 
                     Dim ErrLog As StreamWriter = New StreamWriter(AppExePath & "LOG\err" & strLogFileName & ".txt", True)
-                    ErrLog.WriteLine("Failed: " & vbTab & CStr(Date.Now) & vbTab & "" & strFullFile)
-                    ErrLog.WriteLine("Error " & vbTab & CStr(Date.Now) & vbTab & ex.Message)
+                    ErrLog.WriteLine("Failed: " & vbTab & Date.Now & vbTab & strFullFile)
+                    ErrLog.WriteLine("Error " & vbTab & Date.Now & vbTab & ex.Message)
                     ErrLog.Close()
 
                     lblFTP.Text = ex.Message
@@ -594,8 +594,8 @@ Partial Public Class Form1
 
             Dim Logd As StreamWriter = New StreamWriter(AppExePath & "LOG\" & strLogFileName & ".txt", True)
             rtxLog.Text = "Done......" & Folder
-            Logd.WriteLine(CStr(Date.Now) & vbTab & "Done......" & Folder)
-            Logd.WriteLine(CStr(Date.Now) & vbTab & lblTime.Text)
+            Logd.WriteLine(Date.Now & vbTab & "Done......" & Folder)
+            Logd.WriteLine(Date.Now & vbTab & lblTime.Text)
             Logd.Close()
 
             If session.Opened Then session.Close()

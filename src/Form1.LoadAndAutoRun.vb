@@ -192,8 +192,8 @@ Partial Public Class Form1
                   ' made.
                   bolBU = False
 
-                  If fList(X).ToString <> "" Then
-                    strSFolder = fList(X).ToString
+                  If fList(X) <> "" Then
+                    strSFolder = fList(X)
                     ' The local-copy box overrides every remote choice for this slot.
                     If c11.Checked = True Then
                       bolBU = BackUptoFolder(strSFolder, tmpD)
@@ -263,8 +263,8 @@ Partial Public Class Form1
                 Dim X As Integer
                 For X = 0 To fList.Length - 1
                   bolBU = False
-                  If fList(X).ToString <> "" Then
-                    strSFolder = fList(X).ToString
+                  If fList(X) <> "" Then
+                    strSFolder = fList(X)
                     If c21.Checked = True Then
                       bolBU = BackUptoFolder(strSFolder, tmpD)
                     Else
@@ -327,8 +327,8 @@ Partial Public Class Form1
                 Dim X As Integer
                 For X = 0 To fList.Length - 1
                   bolBU = False
-                  If fList(X).ToString <> "" Then
-                    strSFolder = fList(X).ToString
+                  If fList(X) <> "" Then
+                    strSFolder = fList(X)
                     If c31.Checked = True Then
                       bolBU = BackUptoFolder(strSFolder, tmpD)
                     Else
@@ -392,8 +392,8 @@ Partial Public Class Form1
                 Dim X As Integer
                 For X = 0 To fList.Length - 1
                   bolBU = False
-                  If fList(X).ToString <> "" Then
-                    strSFolder = fList(X).ToString
+                  If fList(X) <> "" Then
+                    strSFolder = fList(X)
                     If c41.Checked = True Then
                       bolBU = BackUptoFolder(strSFolder, tmpD)
                     Else
@@ -456,8 +456,8 @@ Partial Public Class Form1
                 Dim X As Integer
                 For X = 0 To fList.Length - 1
                   bolBU = False
-                  If fList(X).ToString <> "" Then
-                    strSFolder = fList(X).ToString
+                  If fList(X) <> "" Then
+                    strSFolder = fList(X)
                     If c51.Checked = True Then
                       bolBU = BackUptoFolder(strSFolder, tmpD)
                     Else
@@ -520,8 +520,8 @@ Partial Public Class Form1
                 Dim X As Integer
                 For X = 0 To fList.Length - 1
                   bolBU = False
-                  If fList(X).ToString <> "" Then
-                    strSFolder = fList(X).ToString
+                  If fList(X) <> "" Then
+                    strSFolder = fList(X)
                     If c61.Checked = True Then
                       bolBU = BackUptoFolder(strSFolder, tmpD)
                     Else
@@ -584,8 +584,8 @@ Partial Public Class Form1
                 Dim X As Integer
                 For X = 0 To fList.Length - 1
                   bolBU = False
-                  If fList(X).ToString <> "" Then
-                    strSFolder = fList(X).ToString
+                  If fList(X) <> "" Then
+                    strSFolder = fList(X)
                     If c71.Checked = True Then
                       bolBU = BackUptoFolder(strSFolder, tmpD)
                     Else
@@ -646,8 +646,8 @@ Partial Public Class Form1
                 Dim X As Integer
                 For X = 0 To fList.Length - 1
                   bolBU = False
-                  If fList(X).ToString <> "" Then
-                    strSFolder = fList(X).ToString
+                  If fList(X) <> "" Then
+                    strSFolder = fList(X)
                     If c81.Checked = True Then
                       bolBU = BackUptoFolder(strSFolder, tmpD)
                     Else
@@ -708,8 +708,8 @@ Partial Public Class Form1
                 Dim X As Integer
                 For X = 0 To fList.Length - 1
                   bolBU = False
-                  If fList(X).ToString <> "" Then
-                    strSFolder = fList(X).ToString
+                  If fList(X) <> "" Then
+                    strSFolder = fList(X)
                     If c91.Checked = True Then
                       bolBU = BackUptoFolder(strSFolder, tmpD)
                     Else
@@ -770,8 +770,8 @@ Partial Public Class Form1
                 Dim X As Integer
                 For X = 0 To fList.Length - 1
                   bolBU = False
-                  If fList(X).ToString <> "" Then
-                    strSFolder = fList(X).ToString
+                  If fList(X) <> "" Then
+                    strSFolder = fList(X)
                     If c101.Checked = True Then
                       bolBU = BackUptoFolder(strSFolder, tmpD)
                     Else
@@ -831,8 +831,8 @@ Partial Public Class Form1
                 Dim X As Integer
                 For X = 0 To fList.Length - 1
                   bolBU = False
-                  If fList(X).ToString <> "" Then
-                    strSFolder = fList(X).ToString
+                  If fList(X) <> "" Then
+                    strSFolder = fList(X)
                     If c111.Checked = True Then
                       bolBU = BackUptoFolder(strSFolder, tmpD)
                     Else
@@ -893,8 +893,8 @@ Partial Public Class Form1
                 Dim X As Integer
                 For X = 0 To fList.Length - 1
                   bolBU = False
-                  If fList(X).ToString <> "" Then
-                    strSFolder = fList(X).ToString
+                  If fList(X) <> "" Then
+                    strSFolder = fList(X)
                     If c121.Checked = True Then
                       bolBU = BackUptoFolder(strSFolder, tmpD)
                     Else
