@@ -17,14 +17,13 @@ Partial Public Class Form1
             Return False
         End Try
 
-        Dim strFullFile, strFTPFile, strFTPFolder As String
+        Dim strFullFile, strFTPFolder As String
         Dim strFFileDate As String
         Dim dtFDate As Date
         Dim strFileName As String
         Dim dblFFileSize As Double
 
         strFullFile = ""
-        strFTPFile = ""
         dtFDate = "1/1/1900"
         strFFileDate = ""
         dblFFileSize = 0
@@ -61,7 +60,6 @@ Partial Public Class Form1
                 transferOptions.TransferMode = TransferMode.Binary
                 For Each strFullFile In collectionOfFiles
                     'Save Files
-                    strFTPFile = ""
                     strFTPFolder = ""
                     strFileName = ""
                     lblStat.Text = ""
@@ -81,7 +79,6 @@ Partial Public Class Form1
                         dblFFileSize = FileInfos.Length
                         strFTPFolder = RemoveDrive(strFTPFolder)
                         strFileName = Path.GetFileName(strFullFile)
-                        strFTPFile = strFullFile
 
                         Application.DoEvents()
 
@@ -96,14 +93,10 @@ Partial Public Class Form1
                         If FilesinUse = False Then
 
                             Try
-                                Dim bolSkipCheck As Boolean
-                                bolSkipCheck = False
 
                                 Dim strFTPFileToUp As String
-                                Dim strFTPLocalToUp As String
 
                                 strFTPFileToUp = "/" & strFTPFolder & "/" & strFileName
-                                strFTPLocalToUp = strFTPFile
 
                                 Dim dtFTPFileDate As DateTime
                                 Dim dblFTPFileSize As Double
@@ -265,8 +258,6 @@ Partial Public Class Form1
 
 
         ' SESSION
-        Dim strUpFile As String
-        strUpFile = ""
 
         Dim sessionOptions As New WinSCP.SessionOptions
         With sessionOptions
@@ -296,8 +287,6 @@ Partial Public Class Form1
                 Dim dteBackUp As Date
                 dteBackUp = CDate(txtDate.Text)
                 dteBackUp = CDate(dteBackUp.ToShortDateString)
-                Dim dteToday As Date
-                dteToday = CDate(Date.Now.ToShortDateString)
                 Dim intFileMask As Integer
                 intFileMask = CInt(DateDiff(DateInterval.Day, dteBackUp.AddDays(-1), Date.Now))
                 transferOptions.FileMask = "*>=" & intFileMask & "D"
@@ -305,7 +294,6 @@ Partial Public Class Form1
                 transferOptions.FileMask = "*>=3D"
             End If
 
-            strUpFile = StrFolder
 
             session.Timeout = New TimeSpan(0, 10, 0)
             session.Open(sessionOptions)
@@ -358,14 +346,13 @@ Partial Public Class Form1
         End Try
 
         intFullCount = 0
-        Dim strFullFile, strFTPFile, strFTPFolder As String
+        Dim strFullFile, strFTPFolder As String
         Dim strFFileDate As String
         Dim dtFDate As Date
         Dim strFileName As String
         Dim dblFFileSize As Double
 
         strFullFile = ""
-        strFTPFile = ""
         dtFDate = "1/1/1900"
         strFFileDate = ""
         dblFFileSize = 0
@@ -408,7 +395,6 @@ Partial Public Class Form1
                 intFullCount = intFullCount + 1
                 intLogCount = intLogCount + 1
 
-                strFTPFile = ""
                 strFTPFolder = ""
                 strFileName = ""
                 dblFFileSize = 0
@@ -422,7 +408,6 @@ Partial Public Class Form1
                     strFTPFolder = RemoveDrive(strFTPFolder)
                     strFTPFolder = Replace(strFTPFolder, "\", "/")
                     strFileName = Path.GetFileName(strFullFile)
-                    strFTPFile = strFullFile
 
                     Application.DoEvents()
 
@@ -444,14 +429,10 @@ Partial Public Class Form1
                         'COMPARE FILE EXISTS AND WRITE TO FTP LOG
 
                         Try
-                            Dim bolSkipCheck As Boolean
-                            bolSkipCheck = False
 
                             Dim strFTPFileToUp As String
-                            Dim strFTPLocalToUp As String
 
                             strFTPFileToUp = "/" & strFTPFolder & "/" & strFileName
-                            strFTPLocalToUp = strFTPFile
 
                             If session.FileExists(strFTPFileToUp) Then
                                 'FILE COUNTER

@@ -95,7 +95,7 @@ Partial Public Class Form1
       End Try
       ' The server line is read only to move past it. The server used is always the value set in
       ' code on the next line.
-      tempt = reader2.ReadLine()
+      reader2.ReadLine()
       WELROTIAServer = "ftp01.backupserver.example"
       WELROTIAPort = reader2.ReadLine()
       WELROTIAUser = reader2.ReadLine()
@@ -147,9 +147,6 @@ Partial Public Class Form1
       ' Disabling the button stops a manual backup from being started while the unattended run is
       ' in progress.
       btnBU.Enabled = False
-      Dim intCount As Integer
-      Dim dtETime As DateTime
-      dtETime = DateTime.Now
       dtStartTime = DateTime.Now
       Dim strSFolder As String
       Dim boIGNORE As Boolean

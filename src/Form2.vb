@@ -98,10 +98,8 @@ Public Class Form2
                 WELROTIAUser = sr.ReadLine
 
                 COUSAPWD = sr.ReadLine
-                Dim TMP As String
-
                 ' The auto flag line is read only to move on to the SSH line.
-                TMP = sr.ReadLine
+                sr.ReadLine()
 
                 COUSASSH = sr.ReadLine
 
@@ -127,10 +125,10 @@ Public Class Form2
 
                 txtSMTPPWD.Text = enc.Decrypt(tmpPwd, "ENCRYPTION_KEY_PLACEHOLDER")
                 txtSMTPReply.Text = sr1.ReadLine
-                Dim TMP1 As String = sr1.ReadLine
+                Dim strActive As String = sr1.ReadLine
 
                 ' Only the exact text "True" checks the box, so a missing line reads as unchecked.
-                If TMP1 = "True" Then chkActive.Checked = True Else chkActive.Checked = False
+                If strActive = "True" Then chkActive.Checked = True Else chkActive.Checked = False
 
                 txtCO.Text = sr1.ReadLine
 
