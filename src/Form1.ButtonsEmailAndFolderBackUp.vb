@@ -604,7 +604,7 @@ Partial Public Class Form1
         Dim gLogSDir As String = ""
         Dim gLogFileName As String = ""
         Dim dtLastWrite As Date = "1/1/1900"
-        Dim IntRet As Double = 0
+        Dim dblFileSize As Double = 0
         ' intLogCount is reset per source folder, so the 100-file refresh starts over for each
         ' one.
         intLogCount = 0
@@ -629,7 +629,7 @@ Partial Public Class Form1
                     Try
                         fi = New FileInfo(File)
                         dtLastWrite = fi.LastWriteTime
-                        IntRet = fi.Length
+                        dblFileSize = fi.Length
                         gLogSDir = fi.DirectoryName
                         gLogSDir = RemoveDrive(gLogSDir) 'remove drive (C:)
                         gLogFileName = Path.GetFileName(File)
@@ -654,21 +654,21 @@ Partial Public Class Form1
 
                             ' Size is shown in thousands of bytes. For example, 2,048,000 bytes
                             ' displays as "2,048.00 kb".
-                            lblFTP.Text = "File Size: " & (IntRet / 1000).ToString("N2") & " kb" & "  - " & intFullCount & " Files Processed"
+                            lblFTP.Text = "File Size: " & (dblFileSize / 1000).ToString("N2") & " kb" & "  - " & intFullCount & " Files Processed"
                             System.Windows.Forms.Application.DoEvents()
                             If System.IO.File.Exists(StrPathB) Then
                                 Dim fm As FileInfo
                                 fm = New FileInfo(StrPathB)
                                 Dim dtCLastWrite As Date = fm.LastWriteTime
-                                Dim IntRetB As Double = fm.Length
+                                Dim dblDestFileSize As Double = fm.Length
                                 ' Shows the destination value first and the source value second,
                                 ' for both the date and the length.
                                 lblStat.Text = dtCLastWrite.ToShortDateString + " : " & dtLastWrite.ToShortDateString
-                                lblStat.Text = lblStat.Text + " - " & IntRetB.ToString + " : " & IntRet.ToString
+                                lblStat.Text = lblStat.Text + " - " & dblDestFileSize.ToString + " : " & dblFileSize.ToString
                                 System.Windows.Forms.Application.DoEvents()
                                 ' A file is copied when its source is newer or its length
                                 ' differs.
-                                If ((dtCLastWrite < dtLastWrite) Or (IntRetB <> IntRet)) Then
+                                If ((dtCLastWrite < dtLastWrite) Or (dblDestFileSize <> dblFileSize)) Then
                                     rtxLog.Text = "Copying-RW: " + gLogFolder + vbCrLf + rtxLog.Text
                                     System.Windows.Forms.Application.DoEvents()
                                     System.IO.File.Copy(gLogFolder, StrPathB, True)

@@ -119,10 +119,10 @@ Partial Public Class Form1
                 WELROTIAPort = objStreamReader.ReadLine
                 WELROTIAUser = objStreamReader.ReadLine
                 COUSAPWD = objStreamReader.ReadLine
-                Dim oEncyptDecrypt As New EncryptDecryptLibrary.clsEncryptDecrypt(AlgorithmType.AES256)
+                Dim oEncryptDecrypt As New EncryptDecryptLibrary.clsEncryptDecrypt(AlgorithmType.AES256)
                 ' If decryption throws, the empty Catch ends the read here, so COUSASSH keeps its
                 ' previous value.
-                WELROTIAPassword = oEncyptDecrypt.Decrypt(COUSAPWD, "ENCRYPTION_KEY_PLACEHOLDER")
+                WELROTIAPassword = oEncryptDecrypt.Decrypt(COUSAPWD, "ENCRYPTION_KEY_PLACEHOLDER")
                 ' The sixth line is the auto flag written from chkAuto. It is read only to advance to
                 ' the next line and is discarded, so chkAuto is not restored here.
                 objStreamReader.ReadLine()

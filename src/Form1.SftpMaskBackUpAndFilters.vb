@@ -64,14 +64,14 @@ Partial Public Class Form1
 
 
                 If chkFileMask.Checked Then
-                    Dim strTempDate As DateTime
+                    Dim dtTempDate As DateTime
                     ' This conversion throws if the text is not a date. txtDate_Leave only warns
                     ' and keeps the text, so a bad entry still fails here.
-                    strTempDate = CType(txtDate.Text, DateTime)
+                    dtTempDate = CType(txtDate.Text, DateTime)
                     Dim strYear, strmonth, strDay As String
-                    strYear = strTempDate.Year.ToString
-                    strmonth = strTempDate.Month.ToString
-                    strDay = strTempDate.Day.ToString
+                    strYear = dtTempDate.Year.ToString
+                    strmonth = dtTempDate.Month.ToString
+                    strDay = dtTempDate.Day.ToString
                     strFileMaskDate = strYear & "-" & strmonth & "-" & strDay
 
                     ' The WinSCP mask "*>=" plus a date selects files modified on or after that
@@ -181,25 +181,23 @@ Partial Public Class Form1
     ''' Each folder's filter list is AppExePath &amp; name &amp; ".txt", with a backup copy under
     ''' name &amp; "OLD.txt". For "txtDir1" these are txtDir1.txt and txtDir1OLD.txt.
     ''' </summary>
-    Private Sub Filterchanged(str1 As String, strText As String, chkMode As Boolean)
+    Private Sub Filterchanged(strListName As String, strText As String, chkMode As Boolean)
         ' The bolFormLoad guard keeps checkbox states set during loading from opening dialogs or
         ' moving files. An empty folder box also does nothing.
         If bolFormLoad = True And strText <> "" Then
 
-            Dim str As String
-            str = str1
             Dim OldFile As String
-            OldFile = str & "OLD"
+            OldFile = strListName & "OLD"
 
             If chkMode Then
                 Dim frm As Form3
                 ' Checking again restores the list saved when it was unchecked, so Form3 opens on
                 ' the previous filters. The backup is removed once the dialog closes.
                 If System.IO.File.Exists(AppExePath & OldFile & ".txt") Then
-                    System.IO.File.Copy(AppExePath & OldFile & ".txt", AppExePath & str & ".txt", True)
+                    System.IO.File.Copy(AppExePath & OldFile & ".txt", AppExePath & strListName & ".txt", True)
                 End If
                 frm = New Form3
-                frm.strMode = str
+                frm.strListName = strListName
                 frm.strDIR = strText
                 frm.ShowDialog()
                 If System.IO.File.Exists(AppExePath & OldFile & ".txt") Then
@@ -207,9 +205,9 @@ Partial Public Class Form1
                 End If
             Else
                 ' Unchecking moves the active list aside rather than losing it.
-                If System.IO.File.Exists(AppExePath & str & ".txt") Then
-                    System.IO.File.Copy(AppExePath & str & ".txt", AppExePath & OldFile & ".txt", True)
-                    System.IO.File.Delete(AppExePath & str & ".txt")
+                If System.IO.File.Exists(AppExePath & strListName & ".txt") Then
+                    System.IO.File.Copy(AppExePath & strListName & ".txt", AppExePath & OldFile & ".txt", True)
+                    System.IO.File.Delete(AppExePath & strListName & ".txt")
                 End If
             End If
 

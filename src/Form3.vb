@@ -1,16 +1,16 @@
 Imports System.IO
 Public Class Form3
-    Public strMode As String
+    Public strListName As String
     Public strDIR As String
 
     ''' <summary>
-    ''' Lists the subfolders of strDIR; those already in the filter list AppExePath &amp; strMode
-    ''' &amp; ".txt" are ticked.
+    ''' Lists the subfolders of strDIR; those already in the filter list AppExePath &amp;
+    ''' strListName &amp; ".txt" are ticked.
     ''' </summary>
     Private Sub Form3_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim strList As String = ""
-        If File.Exists(AppExePath & strMode & ".txt") Then
-            strList = File.ReadAllText(AppExePath & strMode & ".txt")
+        If File.Exists(AppExePath & strListName & ".txt") Then
+            strList = File.ReadAllText(AppExePath & strListName & ".txt")
         End If
         Dim arrList() As String = Split(strList, vbNewLine)
         Try
@@ -28,7 +28,7 @@ Public Class Form3
     ''' The backup splits the list on vbNewLine, one full folder path an entry.
     ''' </summary>
     Private Sub btnSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSave.Click
-        Dim writer As New StreamWriter(AppExePath & strMode & ".txt")
+        Dim writer As New StreamWriter(AppExePath & strListName & ".txt")
         writer.Write(String.Join(vbNewLine, chkFolders.CheckedItems.Cast(Of String)()))
         writer.Close()
         Me.Close()
