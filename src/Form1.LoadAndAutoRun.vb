@@ -29,8 +29,8 @@ Partial Public Class Form1
     strUser = reader.ReadLine()
     Dim tempt As String = reader.ReadLine()
 
-    ' Both password lines, here and at 83, are decrypted with the same key, so Setting1.txt and
-    ' Setting.txt must be encrypted with it.
+    ' Both password lines, here and in Setting.txt below, are decrypted with the same key, so
+    ' Setting1.txt and Setting.txt must be encrypted with it.
     strEmailPWD = s.Decrypt(tempt, "ENCRYPTION_KEY_PLACEHOLDER")
     strReply = reader.ReadLine()
     tempt = reader.ReadLine()
@@ -51,11 +51,11 @@ Partial Public Class Form1
     Dim strMM As String = DateTime.Now.Minute.ToString
     ' The parts are not zero-padded, so the name is 8 to 12 characters long: a four-digit year
     ' followed by four parts of one or two digits each. The error and activity logs, and the email
-    ' at 889, all use this same name.
+    ' after the run, all use this same name.
     strLogFileName = strYear & strMonth & strDay & StrHour & strMM
     bolAutoRun = False
     ' bolStop starts False. Only a True value by the end of the run skips the settings save at
-    ' 920.
+    ' its end.
     bolStop = False
     ' bolFormLoad is False only while CheckFilterFiles runs at this point in the load.
     bolFormLoad = False
@@ -65,7 +65,7 @@ Partial Public Class Form1
     Dim strDATE As String
 
     ' Setting.txt must hold, in this order: last-run time, server, port, user, encrypted password,
-    ' auto-run flag and SSH value. The writer at 922 keeps this order.
+    ' auto-run flag and SSH value. The writer at the end of the run keeps this order.
     Dim reader2 As New StreamReader(AppExePath & "Setting.txt")
     Try
       strDATE = reader2.ReadLine()
@@ -101,9 +101,9 @@ Partial Public Class Form1
       WELROTIAUser = reader2.ReadLine()
       COUSAPWD = reader2.ReadLine()
       ' The auto-run line is converted to Boolean here. Text that does not convert throws into the
-      ' handler at 86, which skips the whole run.
+      ' Catch below, which skips the whole run.
       bolAutoRun = reader2.ReadLine()
-      ' If the parse at 67 failed, varX still holds its default value, and that is what the box
+      ' If the date parse above failed, varX still holds its default value, and that is what the box
       ' shows.
       txtDate.Text = varX
       chkAuto.Checked = bolAutoRun
@@ -982,11 +982,11 @@ Partial Public Class Form1
       If bolStop = True Then End
       btnBU.Enabled = True
       ' The file is rewritten in the same line order the load reads it. The first line becomes the
-      ' current time, which the next start parses at 67 as its mask date.
+      ' current time, which the next start parses as its mask date.
       writer = New StreamWriter(AppExePath & "Setting.txt")
       writer.WriteLine(DateTime.Now)
-      ' The second line is always read and discarded at 75. This write only keeps the later lines
-      ' in their positions.
+      ' The second line is always read and discarded at load. This write only keeps the later
+      ' lines in their positions.
       writer.WriteLine("ftp01.backupserver.example")
       writer.WriteLine(WELROTIAPort)
       writer.WriteLine(WELROTIAUser)
@@ -1003,7 +1003,7 @@ Partial Public Class Form1
 
       ' Write, not WriteLine, so no newline follows the last value. An empty value leaves the file
       ' ending after the auto-run flag, so ReadLine returns Nothing, and Nothing compares equal to
-      ' "" at 96.
+      ' "" where the load picks FTP or SFTP.
       writer.Write(COUSASSH)
       writer.Close()
       End
